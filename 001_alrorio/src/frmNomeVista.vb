@@ -1,0 +1,5 @@
+''' <summary>
+''' tbNome is Public so callers can read the entered description.
+''' </summary>
+Public Class frmNomeVista
+End Class

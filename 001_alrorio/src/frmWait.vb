@@ -1,0 +1,6 @@
+''' <summary>
+''' Modeless wait window, opened and closed only through absReport.WaitStart and WaitEnd.
+''' </summary>
+Public Class frmWait
+
+End Class
