@@ -11,6 +11,28 @@ namespace SydeMex.RadarCube.Common
         rsPivot = 1,
         rsDataOnly = 2,
     }
+
+    /// <summary>
+    /// How a filter compares a member or a measure value with the filter's values.
+    /// </summary>
+    public enum TOLAPFilterCondition
+    {
+        /// <summary>Equal to the first value.</summary>
+        fcEqual = 1,
+        /// <summary>At least the first value.</summary>
+        fcAtLeast = 13,
+        /// <summary>Between the first and the second value, both ends included.</summary>
+        fcBetween = 21,
+    }
+
+    /// <summary>
+    /// What a level filter looks at.
+    /// </summary>
+    public enum TOLAPFilterType
+    {
+        /// <summary>The captions of the level's members.</summary>
+        ftCaption = 1,
+    }
 } 
 namespace SydeMex.RadarCube.Common.Excel
 {
