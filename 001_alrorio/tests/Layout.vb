@@ -31,3 +31,38 @@ Module Layout
         Return CType(r.ptMain.FindForm(), frmReportViewer)
     End Function
 End Module
+
+Module Screens
+    ''' <summary>Opens frmMain for an operator as Main does, but without waiting for it to close.</summary>
+    Function OpenMain(ByVal operatore As Double) As frmMain
+        Parametri.IdOperatore = operatore
+        Dim frm As New frmMain
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>Selects a node of the report tree and presses "Mostra Report"; gives the viewer it opened.</summary>
+    Function Mostra(ByVal frm As frmMain, ByVal node As TreeNode) As frmReportViewer
+        frm.TreeView1.SelectedNode = node
+        frm.cbMostra.PerformClick()
+        Return Application.OpenForms.OfType(Of frmReportViewer)().Last()
+    End Function
+
+    Function ReportNode(ByVal frm As frmMain, ByVal code As String) As TreeNode
+        Return frm.TreeView1.Nodes(code)
+    End Function
+
+    Sub CloseAll()
+        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+    End Sub
+
+    ''' <summary>Types a name into frmNomeVista and confirms it.</summary>
+    Function Nome(ByVal text As String) As Action(Of Form)
+        Return Sub(f)
+                   CType(f, frmNomeVista).tbNome.Text = text
+                   CType(f, frmNomeVista).cbOk.PerformClick()
+               End Sub
+    End Function
+End Module

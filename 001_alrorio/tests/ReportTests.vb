@@ -54,35 +54,6 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Sub FormFiltersReachTheGrid()
-        ' As frmMain.ImpostaParametri copies them: minimum count, seasons, quarters and months, clubs.
-        Dim r = Report("b")
-        r.filtroNumMinRisultati = 100
-        r.filtroNumAnni = 2
-        r.visTempo = True
-        r.visSocieta = True
-        Using viewer = Show(r)
-            Dim layout = LayoutXml(viewer.ptMain)
-            Assert.Equal(Geo & ", Societa.Societa - Societa", Area(layout, "laRow"))
-            Assert.Equal(Season & ", Data Tessera.Trimestre Sportivo, Data Tessera.Mese, Sesso.Sesso, Data Nascita.Fascia", Area(layout, "laColumn"))
-            Assert.Equal("stAscending", Hierarchy(layout, "[Data Tessera].[Trimestre Sportivo]").@sort)
-            Assert.Equal({CStr(CurrentSeason() - 1), CStr(CurrentSeason())}, {Hierarchy(layout, "[Data Tessera].[Anno Sportivo]").<Filter>.@first, Hierarchy(layout, "[Data Tessera].[Anno Sportivo]").<Filter>.@second})
-            Dim f = layout.<Measure>.<Filter>
-            Assert.Equal({"fcAtLeast", "100"}, {f.@condition, f.@first})
-        End Using
-
-        ' 0 seasons means all of them: no seasons filter. Adhesion reports add their own quarters and months.
-        r = Report("d")
-        r.filtroNumAnni = 0
-        r.visTempo = True
-        Using viewer = Show(r)
-            Dim layout = LayoutXml(viewer.ptMain)
-            Assert.Equal("Data Adesione.Anno Sportivo, Data Adesione.Trimestre Sportivo, Data Adesione.Mese, Prodotti Generale.Prodotto", Area(layout, "laColumn"))
-            Assert.Null(Hierarchy(layout, "[Data Adesione].[Anno Sportivo]").Element("Filter"))
-        End Using
-    End Sub
-
-    <Fact>
     Sub SeasonsLabelFollowsTheSpinner()
         Using frm As New frmMain
             frm.tbAnni.Value = 3
