@@ -34,37 +34,40 @@ namespace SydeMex.RadarCube.WinForms
         public void EndInit() { }
     }
 
-    public class TFilter
+    /// <summary>What a level filter and a measure filter share: the condition and its values.</summary>
+    public abstract class TCustomFilter
     {
-        public TFilter(TLevel level, IList<string> members, TOLAPFilterType filterType, TMeasure measure,
-            TOLAPFilterCondition condition, object firstValue, object secondValue)
+        internal TCustomFilter(TOLAPFilterCondition condition, object firstValue, object secondValue)
         {
-            Level = level;
-            FilterType = filterType;
             Condition = condition;
             FirstValue = firstValue;
             SecondValue = secondValue;
         }
-        public TLevel Level { get; }
-        public TOLAPFilterType FilterType { get; }
         public TOLAPFilterCondition Condition { get; }
         public object FirstValue { get; }
         public object SecondValue { get; }
     }
 
-    public class TMeasureFilter
+    public class TFilter : TCustomFilter
+    {
+        public TFilter(TLevel level, IList<string> members, TOLAPFilterType filterType, TMeasure measure,
+            TOLAPFilterCondition condition, object firstValue, object secondValue) : base(condition, firstValue, secondValue)
+        {
+            Level = level;
+            FilterType = filterType;
+        }
+        public TLevel Level { get; }
+        public TOLAPFilterType FilterType { get; }
+    }
+
+    public class TMeasureFilter : TCustomFilter
     {
         public TMeasureFilter(TMeasure measure, TOLAPFilterCondition condition, object firstValue, object secondValue)
+            : base(condition, firstValue, secondValue)
         {
             Measure = measure;
-            Condition = condition;
-            FirstValue = firstValue;
-            SecondValue = secondValue;
         }
         public TMeasure Measure { get; }
-        public TOLAPFilterCondition Condition { get; }
-        public object FirstValue { get; }
-        public object SecondValue { get; }
     }
 
     public class TLevel
@@ -200,9 +203,7 @@ namespace SydeMex.RadarCube.WinForms
             set
             {
                 cube = value;
-                foreach (var a in areas) a.Clear();
-                Dimensions.Known.Clear();
-                Measures.Known.Clear();
+                ClearLayout();
                 Changed();
             }
         }
@@ -250,14 +251,14 @@ namespace SydeMex.RadarCube.WinForms
             return Convert.ToString(value, CultureInfo.InvariantCulture);
         }
 
-        private static string Condition(TOLAPFilterCondition condition, object first, object second)
+        private static string Condition(TCustomFilter f)
         {
-            switch (condition)
+            switch (f.Condition)
             {
-                case TOLAPFilterCondition.fcEqual: return "= " + Invariant(first);
-                case TOLAPFilterCondition.fcAtLeast: return ">= " + Invariant(first);
-                case TOLAPFilterCondition.fcBetween: return Invariant(first) + " .. " + Invariant(second);
-                default: return condition + " " + Invariant(first) + " " + Invariant(second);
+                case TOLAPFilterCondition.fcEqual: return "= " + Invariant(f.FirstValue);
+                case TOLAPFilterCondition.fcAtLeast: return ">= " + Invariant(f.FirstValue);
+                case TOLAPFilterCondition.fcBetween: return Invariant(f.FirstValue) + " .. " + Invariant(f.SecondValue);
+                default: return f.Condition + " " + Invariant(f.FirstValue) + " " + Invariant(f.SecondValue);
             }
         }
 
@@ -276,26 +277,27 @@ namespace SydeMex.RadarCube.WinForms
                     {
                         var s = Caption(h) + " (" + h.Level.SortType;
                         var f = h.Level.Filter;
-                        return s + (f == null ? "" : "; " + Condition(f.Condition, f.FirstValue, f.SecondValue)) + ")";
+                        return s + (f == null ? "" : "; " + Condition(f)) + ")";
                     })).ToArray());
                 cells.Add(new[] { "Measures" }.Concat(VisibleMeasures.Select(m => m.DisplayName + " (" + m.DefaultFormat +
-                    (m.Filter == null ? "" : "; " + Condition(m.Filter.Condition, m.Filter.FirstValue, m.Filter.SecondValue)) + ")")).ToArray());
+                    (m.Filter == null ? "" : "; " + Condition(m.Filter)) + ")")).ToArray());
                 return cells;
             }
             var rows = areas[(int)TLayoutArea.laRow];
             foreach (var h in areas[(int)TLayoutArea.laFilter])
-                cells.Add(new[] { Caption(h), h.Level.Filter == null ? "(All)" : Condition(h.Level.Filter.Condition, h.Level.Filter.FirstValue, h.Level.Filter.SecondValue) });
+                cells.Add(new[] { Caption(h), h.Level.Filter == null ? "(All)" : Condition(h.Level.Filter) });
             foreach (var h in areas[(int)TLayoutArea.laColumn])
                 cells.Add(rows.Select(r => "").Concat(new[] { Caption(h) }).ToArray());
             cells.Add(rows.Select(Caption).Concat(VisibleMeasures.Select(m => m.DisplayName)).ToArray());
             return cells;
         }
 
-        private static XElement FilterXml(TOLAPFilterCondition condition, object first, object second, TOLAPFilterType? type = null)
+        private static XElement FilterXml(TCustomFilter f)
         {
-            return new XElement("Filter", type == null ? null : new XAttribute("type", type), new XAttribute("condition", condition),
-                first == null ? null : new XAttribute("first", Invariant(first)),
-                second == null ? null : new XAttribute("second", Invariant(second)));
+            return f == null ? null : new XElement("Filter", f is TFilter level ? new XAttribute("type", level.FilterType) : null,
+                new XAttribute("condition", f.Condition),
+                f.FirstValue == null ? null : new XAttribute("first", Invariant(f.FirstValue)),
+                f.SecondValue == null ? null : new XAttribute("second", Invariant(f.SecondValue)));
         }
 
         internal XDocument LayoutXml()
@@ -307,20 +309,25 @@ namespace SydeMex.RadarCube.WinForms
                     new XAttribute("uniqueName", p.h.UniqueName),
                     p.area == null ? null : new XAttribute("area", p.area),
                     new XAttribute("sort", p.h.Level.SortType),
-                    p.h.Level.Filter == null ? null : FilterXml(p.h.Level.Filter.Condition, p.h.Level.Filter.FirstValue, p.h.Level.Filter.SecondValue, p.h.Level.Filter.FilterType))),
+                    FilterXml(p.h.Level.Filter))),
                 Measures.Known.Select(m => new XElement("Measure",
                     new XAttribute("uniqueName", m.UniqueName), new XAttribute("visible", m.Visible),
                     m.DisplayName == null ? null : new XAttribute("displayName", m.DisplayName),
                     m.DefaultFormat == null ? null : new XAttribute("format", m.DefaultFormat),
-                    m.Filter == null ? null : FilterXml(m.Filter.Condition, m.Filter.FirstValue, m.Filter.SecondValue)))));
+                    FilterXml(m.Filter)))));
+        }
+
+        private void ClearLayout()
+        {
+            foreach (var a in areas) a.Clear();
+            Dimensions.Known.Clear();
+            Measures.Known.Clear();
         }
 
         internal void LoadLayout(XDocument doc)
         {
             BeginUpdate();
-            foreach (var a in areas) a.Clear();
-            Dimensions.Known.Clear();
-            Measures.Known.Clear();
+            ClearLayout();
             foreach (var e in doc.Root.Elements("Hierarchy"))
             {
                 var h = Dimensions.FindHierarchy((string)e.Attribute("uniqueName"));
