@@ -50,9 +50,11 @@ Public Class VisteManager
 
             Parametri.frmMain.RefreshReports()
 
+            frmNomeVista.Dispose()
             Return v.idvista
         End If
 
+        frmNomeVista.Dispose()
     End Function
 
     Public Function SalvaVista(ByVal idvista As Double, ByVal xml As String) As Boolean
@@ -83,8 +85,9 @@ Public Class VisteManager
 
         ' Returns 0 when the list dialog is not confirmed.
         If frmElencoViste.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Return frmElencoViste.VistaSelezionata
+            CaricaVista = frmElencoViste.VistaSelezionata
         End If
+        frmElencoViste.Dispose()
 
     End Function
 

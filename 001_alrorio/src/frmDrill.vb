@@ -63,9 +63,9 @@ Public Class frmDrill
         da.Dispose()
 
         If ds.Tables.Count > 0 Then
-            ' Exactly 1000 rows is taken to mean the MAXROWS 1000 cap was hit, so the user is
-            ' offered the full result.
-            If ds.Tables(0).Rows.Count = 1000 Then
+            ' Exactly 1000 rows from the capped query is taken to mean the MAXROWS 1000 cap was hit,
+            ' so the user is offered the full result.
+            If Not bAll AndAlso ds.Tables(0).Rows.Count = 1000 Then
                 If MsgBox("I dati attualmente visualizzati sono solo i primi 1000 dell'intera serie." & vbCrLf & "Desideri visualizzare tutti i dati?" _
                     , MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 

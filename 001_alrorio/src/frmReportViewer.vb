@@ -135,10 +135,11 @@ Public Class frmReportViewer
         Dim xml As String
 
         code = vm.CaricaVista(instReport.ReportCode)
-        ' A code of 0 means no view was chosen, so the grid is left as it is.
+        ' A code of 0 means no view was chosen, so the grid and the bound view are left as they are.
         If code <> 0 Then
             xml = vm.GetXml(code)
             SetXml(xml)
+            VistaCorrente = code
         End If
 
     End Sub

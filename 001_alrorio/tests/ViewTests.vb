@@ -111,6 +111,10 @@ Public Class ViewTests
                       Press("OK")(f)
                   End Sub)
         Assert.Equal("Sesso.Sesso", Area(LayoutXml(viewer.ptMain), "laRow"))
+        ' Saving then overwrites the loaded view.
+        viewer.instReport.AddFilter("[Data Nascita].[Fascia]")
+        Answering(Sub() viewer.tsSalvaVista.PerformClick(), Press("Yes"))
+        Assert.Equal("Data Nascita.Fascia", Area(XElement.Parse(Database.Rows(106).First().xmlVista), "laFilter"))
 
         Answering(Sub() viewer.tsCaricaVista.PerformClick(),
                   Sub(f)
