@@ -72,7 +72,7 @@ Public MustInherit Class absReport
 
         ' Crea un cubo olap
         frmReportViewer.instReport = Me
-        frmReportViewer.ptMain.OLAPPanelSettings.PivotView = CType(2, TrsPivotView)
+        frmReportViewer.ptMain.OLAPPanelSettings.PivotView = TrsPivotView.pvRealized
         frmReportViewer.ptMain.OLAPGridSettings.AllowEditing = False
 
         ' The connection string is shared, so the endpoint chosen here also serves later reports
@@ -88,7 +88,7 @@ Public MustInherit Class absReport
             cube.ConnectionString = ConnectionString
             cube.CubeName = "Tesseramento DW"
 
-            CType(frmReportViewer.ptMain, TCustomOLAPGrid).Cube = cube
+            frmReportViewer.ptMain.Cube = cube
             cube.Active = True
 
         Catch ex As Exception
@@ -98,7 +98,7 @@ Public MustInherit Class absReport
             cube.ConnectionString = ConnectionString
             cube.CubeName = "Tesseramento DW"
 
-            CType(frmReportViewer.ptMain, TCustomOLAPGrid).Cube = cube
+            frmReportViewer.ptMain.Cube = cube
             cube.Active = True
         End Try
 
@@ -142,8 +142,7 @@ Public MustInherit Class absReport
     ''' </summary>
     Public Shared ReadOnly Property ConnectionString() As String
         Get
-            Dim ss As String = mConnectionString
-            Return ss
+            Return mConnectionString
         End Get
     End Property
 
@@ -157,13 +156,13 @@ Public MustInherit Class absReport
         ' The minimum-count filter is applied only when the setting is above 0; otherwise the
         ' measure stays unfiltered.
         If filtroNumMinRisultati > 0 Then
-            Dim filterTes01 As New TMeasureFilter(CType(Me.ptMain, TCustomOLAPGrid).Measures.Item(totName), CType(13, SydeMex.RadarCube.Common.TOLAPFilterCondition), filtroNumMinRisultati, "")
-            CType(Me.ptMain, TCustomOLAPGrid).Measures.Item(totName).Filter = filterTes01
+            Dim minimumFilter As New TMeasureFilter(Me.ptMain.Measures.Item(totName), TOLAPFilterCondition.fcAtLeast, filtroNumMinRisultati, "")
+            Me.ptMain.Measures.Item(totName).Filter = minimumFilter
         End If
 
-        CType(Me.ptMain, TCustomOLAPGrid).Measures.Item(totName).Visible = True
-        CType(Me.ptMain, TCustomOLAPGrid).Measures.Item(totName).DisplayName = displayName
-        CType(Me.ptMain, TCustomOLAPGrid).Measures.Item(totName).DefaultFormat = "#,##0"
+        Me.ptMain.Measures.Item(totName).Visible = True
+        Me.ptMain.Measures.Item(totName).DisplayName = displayName
+        Me.ptMain.Measures.Item(totName).DefaultFormat = "#,##0"
 
     End Sub
 
@@ -187,16 +186,16 @@ Public MustInherit Class absReport
             End If
             ' The range runs from annoCorrente + 1 - filtroNumAnni to annoCorrente. For season N
             ' and 4 years this gives N-3 to N, four seasons inclusive.
-            filterData01 = New TFilter(CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy("[Data Tessera].[Anno Sportivo]").Levels.Item(0), Nothing, CType(1, SydeMex.RadarCube.Common.TOLAPFilterType), Nothing, CType(21, SydeMex.RadarCube.Common.TOLAPFilterCondition), annoCorrente + 1 - filtroNumAnni, annoCorrente)
-            CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy("[Data Tessera].[Anno Sportivo]").Levels.Item(0).Filter = filterData01
+            filterData01 = New TFilter(Me.ptMain.Dimensions.FindHierarchy("[Data Tessera].[Anno Sportivo]").Levels.Item(0), Nothing, TOLAPFilterType.ftCaption, Nothing, TOLAPFilterCondition.fcBetween, annoCorrente + 1 - filtroNumAnni, annoCorrente)
+            Me.ptMain.Dimensions.FindHierarchy("[Data Tessera].[Anno Sportivo]").Levels.Item(0).Filter = filterData01
 
         End If
         ' Set after AddColumn so that it replaces the default sort AddColumn applied.
-        CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy(sDimension).Levels.Item(0).SortType = CType(2, TMembersSortType)
+        Me.ptMain.Dimensions.FindHierarchy(sDimension).Levels.Item(0).SortType = TMembersSortType.stDescending
 
         If visTempo Then
             AddColumn("[Data Tessera].[Trimestre Sportivo]")
-            CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy("[Data Tessera].[Trimestre Sportivo]").Levels.Item(0).SortType = CType(1, TMembersSortType)
+            Me.ptMain.Dimensions.FindHierarchy("[Data Tessera].[Trimestre Sportivo]").Levels.Item(0).SortType = TMembersSortType.stAscending
 
             AddColumn("[Data Tessera].[Mese]")
         End If
@@ -219,11 +218,11 @@ Public MustInherit Class absReport
             Else
                 annoCorrente = DateTime.Today.Year
             End If
-            filterData01 = New TFilter(CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy("[Data Adesione].[Anno Sportivo]").Levels.Item(0), Nothing, CType(1, SydeMex.RadarCube.Common.TOLAPFilterType), Nothing, CType(21, SydeMex.RadarCube.Common.TOLAPFilterCondition), annoCorrente + 1 - filtroNumAnni, annoCorrente)
-            CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy("[Data Adesione].[Anno Sportivo]").Levels.Item(0).Filter = filterData01
+            filterData01 = New TFilter(Me.ptMain.Dimensions.FindHierarchy("[Data Adesione].[Anno Sportivo]").Levels.Item(0), Nothing, TOLAPFilterType.ftCaption, Nothing, TOLAPFilterCondition.fcBetween, annoCorrente + 1 - filtroNumAnni, annoCorrente)
+            Me.ptMain.Dimensions.FindHierarchy("[Data Adesione].[Anno Sportivo]").Levels.Item(0).Filter = filterData01
 
         End If
-        CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy(sDimension).Levels.Item(0).SortType = CType(2, TMembersSortType)
+        Me.ptMain.Dimensions.FindHierarchy(sDimension).Levels.Item(0).SortType = TMembersSortType.stDescending
 
         If visTempo Then
             AddColumn("[Data Adesione].[Trimestre Sportivo]")
@@ -237,17 +236,17 @@ Public MustInherit Class absReport
     ''' Each call appends the hierarchy last in its area, so the order of calls sets the nesting in
     ''' the pivot.
     ''' </summary>
-    Public Sub AddColumn(ByVal sDimensionName As String, Optional ByVal SortType As TMembersSortType = 0)
-        CType(Me.ptMain, TCustomOLAPGrid).PivotingLast(CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy(sDimensionName), CType(1, TLayoutArea))
-        CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy(sDimensionName).Levels.Item(0).SortType = SortType
+    Public Sub AddColumn(ByVal sDimensionName As String, Optional ByVal SortType As TMembersSortType = TMembersSortType.stNatural)
+        Me.ptMain.PivotingLast(Me.ptMain.Dimensions.FindHierarchy(sDimensionName), TLayoutArea.laColumn)
+        Me.ptMain.Dimensions.FindHierarchy(sDimensionName).Levels.Item(0).SortType = SortType
     End Sub
 
-    Public Sub AddRow(ByVal sDimensionName As String, Optional ByVal SortType As TMembersSortType = 0)
-        CType(Me.ptMain, TCustomOLAPGrid).PivotingLast(CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy(sDimensionName), CType(0, TLayoutArea))
-        CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy(sDimensionName).Levels.Item(0).SortType = SortType
+    Public Sub AddRow(ByVal sDimensionName As String, Optional ByVal SortType As TMembersSortType = TMembersSortType.stNatural)
+        Me.ptMain.PivotingLast(Me.ptMain.Dimensions.FindHierarchy(sDimensionName), TLayoutArea.laRow)
+        Me.ptMain.Dimensions.FindHierarchy(sDimensionName).Levels.Item(0).SortType = SortType
     End Sub
     Public Sub AddFilter(ByVal sDimensionName As String)
-        CType(Me.ptMain, TCustomOLAPGrid).PivotingLast(CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy(sDimensionName), CType(2, TLayoutArea))
+        Me.ptMain.PivotingLast(Me.ptMain.Dimensions.FindHierarchy(sDimensionName), TLayoutArea.laFilter)
     End Sub
 
     ''' <summary>
@@ -256,10 +255,10 @@ Public MustInherit Class absReport
     Friend visSocieta As Boolean = False
 
     Public Sub SetIntegrazioneFilter()
-        Dim totalesFilter As TFilter
+        Dim integrazioneFilter As TFilter
         ' Filters the Integrazione level with "N" as both filter values.
-        totalesFilter = New TFilter(CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy("[Prodotti Generale].[Integrazione]").Levels.Item(0), Nothing, CType(1, SydeMex.RadarCube.Common.TOLAPFilterType), Nothing, CType(1, SydeMex.RadarCube.Common.TOLAPFilterCondition), "N", "N")
-        CType(Me.ptMain, TCustomOLAPGrid).Dimensions.FindHierarchy("[Prodotti Generale].[Integrazione]").Levels.Item(0).Filter = totalesFilter
+        integrazioneFilter = New TFilter(Me.ptMain.Dimensions.FindHierarchy("[Prodotti Generale].[Integrazione]").Levels.Item(0), Nothing, TOLAPFilterType.ftCaption, Nothing, TOLAPFilterCondition.fcEqual, "N", "N")
+        Me.ptMain.Dimensions.FindHierarchy("[Prodotti Generale].[Integrazione]").Levels.Item(0).Filter = integrazioneFilter
 
     End Sub
     Public Sub AddPosizioneGeografica()
@@ -269,7 +268,7 @@ Public MustInherit Class absReport
         AddRow("[Societa Delegazioni].[Delegazione]")
 
         If visSocieta Then
-            AddRow("[Societa].[Societa - Societa]", 1)
+            AddRow("[Societa].[Societa - Societa]", TMembersSortType.stAscending)
         End If
 
     End Sub
@@ -282,7 +281,7 @@ Public MustInherit Class absReport
         AddRow("[Comune Residenza Persona].[Comune]")
 
         If visSocieta Then
-            AddRow("[Societa].[Societa - Societa]", 1)
+            AddRow("[Societa].[Societa - Societa]", TMembersSortType.stAscending)
         End If
 
     End Sub
@@ -295,24 +294,24 @@ Public MustInherit Class absReport
         AddRow("[Comune Nascita Persona].[Comune]")
 
         If visSocieta Then
-            AddRow("[Societa].[Societa - Societa]", 1)
+            AddRow("[Societa].[Societa - Societa]", TMembersSortType.stAscending)
         End If
 
     End Sub
 
 
     Public Sub AddLega()
-        AddRow("[Leghe].[Lega]", 1)
+        AddRow("[Leghe].[Lega]", TMembersSortType.stAscending)
     End Sub
 
     Public Sub AddDisciplina()
-        AddRow("[Discipline].[Disciplina]", 1)
+        AddRow("[Discipline].[Disciplina]", TMembersSortType.stAscending)
     End Sub
 
     Public Sub AddProdotto()
         ' Integrazione is added first so that products nest beneath it.
         AddColumn("[Prodotti Generale].[Integrazione]")
-        AddColumn("[Prodotti Generale].[Prodotto]", 1)
+        AddColumn("[Prodotti Generale].[Prodotto]", TMembersSortType.stAscending)
     End Sub
 
 

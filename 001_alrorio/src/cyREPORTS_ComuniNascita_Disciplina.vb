@@ -21,7 +21,7 @@ Public Class cyREPORTS_ComuniNascita_Disciplina
 
         AddPosizioneTemporale()
 
-        AddColumn("[Discipline].[Disciplina]", 1)
+        AddColumn("[Discipline].[Disciplina]", SydeMex.RadarCube.WinForms.TMembersSortType.stAscending)
         AddProdotto()
 
         AddTotaleNTess()
