@@ -14,7 +14,7 @@ Public Class frmDrill
         Me.Close()
     End Sub
 
-    Private Sub frmReportViewer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDrill_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lRiga.Text = cyDescrizioneRiga
         lColonna.Text = cyDescrizioneColonna
 
