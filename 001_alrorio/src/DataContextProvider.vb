@@ -3,8 +3,6 @@ Public Class DataContextProvider
     ''' Returns a new context on every call; the caller must dispose it.
     ''' </summary>
     Public Shared Function CreateDataContext() As DbAlroRioDataContext
-        Dim sc As String = My.Settings.AlroRioConnectionString
-        Dim ctx As New DbAlroRioDataContext(sc)
-        Return ctx
+        Return New DbAlroRioDataContext(My.Settings.AlroRioConnectionString)
     End Function
 End Class

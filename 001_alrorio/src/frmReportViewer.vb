@@ -55,7 +55,6 @@ Public Class frmReportViewer
 
     Private Function GetXml() As String
         Dim stream As New MemoryStream
-        Dim str As String
 
         Cursor = Cursors.WaitCursor
 
@@ -68,8 +67,7 @@ Public Class frmReportViewer
         ' decoded as UTF-8 to match SetXml.
         stream.Position = 0
         stream.Read(myBytes, 0, stream.Length)
-        str = System.Text.Encoding.UTF8.GetString(myBytes)
-        Return str
+        Return System.Text.Encoding.UTF8.GetString(myBytes)
     End Function
 
     Private Sub SetXml(ByVal xml As String)
@@ -104,7 +102,7 @@ Public Class frmReportViewer
             Dim vm As New VisteManager()
             Cursor = Cursors.WaitCursor
 
-            vm.SalvaVista(CType(VistaCorrente, Double), GetXml())
+            vm.SalvaVista(VistaCorrente, GetXml())
 
             Cursor = Cursors.Default
         ElseIf scelta = MsgBoxResult.No Then
