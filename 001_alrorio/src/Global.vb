@@ -16,17 +16,17 @@ Module [Global]
             ' argument sets the operator id.
             If Args(0).ToLower = "absolute" Then
                 If Args.Length = 2 Then
-                    Dim iDoc As Double
+                    Dim idOperatore As Double
                     ' Legge eventuale parametro 2 e lo verifica
                     Try
                         ' Val reads only the leading number, so "12x" gives 12 and text without
                         ' digits gives 0.
-                        iDoc = Val(Args(1))
+                        idOperatore = Val(Args(1))
                     Catch ex As Exception
                         AppError()
                         Return
                     End Try
-                    Parametri.IdOperatore = iDoc
+                    Parametri.IdOperatore = idOperatore
                 Else
                     Parametri.IdOperatore = 0
                 End If
