@@ -28,7 +28,7 @@ Public Class ViewerTests
                 Try
                     viewer.tsbExporta.PerformClick()
                 Catch ex As ComponentModel.Win32Exception
-                    ' No program here opens .xls files; the file is the job's own part.
+                    ' No program here opens .xls files; the test checks only the file.
                 End Try
                 Dim book = XElement.Load(Path.Combine(dir, "export.xls"))
                 Dim ss As XNamespace = "urn:schemas-microsoft-com:office:spreadsheet"
